@@ -279,7 +279,8 @@ Namespace ASP
             ctrl.TemplateControl = Me
             ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control2))
             ctrl.ID = "UpdatePanel1"
-            CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%")
+            Dim accessor As IAttributeAccessor = TryCast(CObj(ctrl), IAttributeAccessor)
+            If accessor IsNot Nothing Then accessor.SetAttribute("style", "width: 100%")
             __BuildControl__control3(ctrl.Triggers)
             Return ctrl
         End Function
