@@ -1,0 +1,64 @@
+Imports System.Net
+Imports System.Net.Http
+Imports Xunit
+
+' Talks HTTP to the site that site.sh started, as a browser would; rows are set up straight in its database.
+Public Class DepartmentsPageTests
+    Private Const Page As String = "http://127.0.0.1:8080/CRM/CRMDepartments.aspx"
+    Private Const Database As String = "Host=127.0.0.1;Database=crm;Username=crm;Password=crm"
+
+    Private ReadOnly _userCode As Integer = Random.Shared.Next(1000000, Integer.MaxValue)
+    Private ReadOnly _client As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer()})
+
+    ' Signs in through the sign-in stand-in, which sends the browser on to the page; returns the page.
+    Private Function SignIn() As String
+        Return _client.GetStringAsync("http://127.0.0.1:8080/CRM/CRMLogin.aspx?UserCode=" & _userCode).Result
+    End Function
+
+    Private Function AddRow(name As String, description As String, status As String, userCode As Integer, outlets As Integer) As Integer
+        Using connection As New Npgsql.NpgsqlConnection(Database)
+            connection.Open()
+            Dim insert As New Npgsql.NpgsqlCommand("INSERT INTO CRM_DEPARTMENTS (GRC_DESC, GRC_DESCINFO, GRC_STATUS, US_CODE) VALUES (@name, @description, @status, @user) RETURNING GR_CODE", connection)
+            insert.Parameters.AddWithValue("name", name)
+            insert.Parameters.AddWithValue("description", If(CObj(description), DBNull.Value))
+            insert.Parameters.AddWithValue("status", status)
+            insert.Parameters.AddWithValue("user", userCode)
+            Dim grCode As Integer = CInt(insert.ExecuteScalar())
+            Dim outlet As New Npgsql.NpgsqlCommand("INSERT INTO CRM_OUTLETS (OL_NAME, GR_CODE) SELECT 'Outlet ' || n, @code FROM generate_series(1, @count) n", connection)
+            outlet.Parameters.AddWithValue("code", grCode)
+            outlet.Parameters.AddWithValue("count", outlets)
+            outlet.ExecuteNonQuery()
+            Return grCode
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub WithoutSession_RedirectsToSignIn()
+        Dim client As New HttpClient(New HttpClientHandler With {.AllowAutoRedirect = False})
+        Dim response = client.GetAsync(Page).Result
+        Assert.Equal(HttpStatusCode.Found, response.StatusCode)
+        Assert.Equal("/CRM/CRMLogin.aspx?ReturnUrl=%2fCRM%2fCRMDepartments.aspx", response.Headers.Location.OriginalString)
+    End Sub
+
+    <Fact>
+    Public Sub List_ShowsOnlyTheUsersDepartments()
+        Dim sales As Integer = AddRow("Sales", "Selling <goods>", "Y", _userCode, 2)
+        Dim stores As Integer = AddRow("Stores", Nothing, "N", _userCode, 0)
+        AddRow("Someone else's", "hidden", "Y", _userCode + 1, 1)
+
+        Dim html As String = SignIn()
+
+        Assert.Matches("(?s)>\s*1\s*</td>.*Sales\(2\).*Selling &lt;goods&gt;.*>\s*Active\s*<.*data-slno='" & sales & "'.*" &
+                       ">\s*2\s*</td>.*Stores\(0\).*>\s*Inactive\s*<.*data-slno='" & stores & "'", html)
+        Assert.DoesNotContain("Someone else", html)
+        Assert.DoesNotContain("No Data Found", html)
+    End Sub
+
+    <Fact>
+    Public Sub List_WithNoDepartments_WarnsNoDataFound()
+        Dim html As String = SignIn()
+
+        Assert.Contains("_CRMDeptDtls"" class=""crmtablediv "">No Data Found</div>", html)
+        Assert.Contains("ShowError('Warning','No Data Found');", html)
+    End Sub
+End Class
