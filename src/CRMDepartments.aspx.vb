@@ -150,8 +150,8 @@ Partial Public Class CRM_CRMDepartments
             txtDepartment.Value = ""
             txtDeptDesc.Value = ""
             chkDeptActive.Checked = False
-            _genFun.RunScript(Me, "   $('#ContentPlaceHolder1_AddDeptDiv').hide();", True)
-            _genFun.RunScript(Me, "   $('#ContentPlaceHolder1_divBackground').hide();", True)
+            _genFun.RunScript(Me, "   $('#" & AddDeptDiv.ClientID & "').hide();", True)
+            _genFun.RunScript(Me, "   $('#" & divBackground.ClientID & "').hide();", True)
             _genFun.RunScript(Me, "ShowError('Info','Data Saved Successfully');", False)
         Else
             _genFun.RunScript(Me, "ShowError('Error','Error on Saving');", True)
@@ -167,8 +167,8 @@ Partial Public Class CRM_CRMDepartments
         Dim dt As DataTable = objBLL.GetDepartmentsDetails(objDto)
         If dt.Rows.Count > 0 Then
 
-            _genFun.RunScript(Me, "   $('#ContentPlaceHolder1_AddDeptDiv').show();", True)
-            _genFun.RunScript(Me, "   $('#ContentPlaceHolder1_divBackground').show();", True)
+            _genFun.RunScript(Me, "   $('#" & AddDeptDiv.ClientID & "').show();", True)
+            _genFun.RunScript(Me, "   $('#" & divBackground.ClientID & "').show();", True)
             txtDepartment.Value = dt.Rows(0)("GRC_DESC")
             objDto.US_CODE = dt.Rows(0)("US_CODE")
             objDto.GR_CODE = dt.Rows(0)("GR_CODE")
