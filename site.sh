@@ -37,7 +37,7 @@ fi
 sql() { su postgres -c "psql -qtAc \"$1\""; }
 [ "$(sql "SELECT 1 FROM pg_roles WHERE rolname = 'crm'")" = 1 ] || sql "CREATE ROLE crm LOGIN PASSWORD 'crm'"
 [ "$(sql "SELECT 1 FROM pg_database WHERE datname = 'crm'")" = 1 ] || sql "CREATE DATABASE crm OWNER crm"
-PGPASSWORD=crm psql -q -h 127.0.0.1 -U crm -d crm -f src/App_Data/schema.sql
+PGPASSWORD=crm PGOPTIONS='-c client_min_messages=warning' psql -q -h 127.0.0.1 -U crm -d crm -f src/App_Data/schema.sql
 
 mkdir -p run
 fastcgi-mono-server4 /applications=/:"$PWD/src" /socket=tcp:127.0.0.1:9000 >run/mono.log 2>&1 &
