@@ -97,10 +97,10 @@ Partial Public Class CRM_CRMDepartments
                 Msginnerhtml.AppendLine("<td class='CrmTdBorder' style='width: 5%;' >")
                 Msginnerhtml.AppendLine(" <input type='hidden' runat='server' id='hdnGrcode' value='" & Server.HtmlEncode(dr("GR_CODE").ToString()) & "'  />   ")
                 Msginnerhtml.AppendLine("</td>")
+                Msginnerhtml.AppendLine("</tr>")
+                Msginnerhtml.AppendLine("</tbody>")
 
             Next
-            Msginnerhtml.AppendLine("</tbody>")
-            Msginnerhtml.AppendLine("</tr>")
 
 
             Msginnerhtml.AppendLine("</table>")
@@ -189,6 +189,8 @@ Partial Public Class CRM_CRMDepartments
 
             If val = "Y" Then
                 chkDeptActive.Checked = True
+            Else
+                chkDeptActive.Checked = False
             End If
 
         End If

@@ -107,7 +107,8 @@ Public Class DepartmentsPageTests
     <Fact>
     Public Sub Edit_LoadsTheRowIntoTheDialog_AndSaveUpdatesIt()
         Dim grCode As String = AddRow("Stores", "Old", "N", _userCode, 1).ToString()
-        Dim edit As String = PostBack(SignIn(), "BTedit", New Dictionary(Of String, String) From {{"hdnGrcodemode", grCode}})
+        ' The dialog's checkbox is still ticked from an earlier edit of an active department.
+        Dim edit As String = PostBack(SignIn(), "BTedit", New Dictionary(Of String, String) From {{"hdnGrcodemode", grCode}, {"chkDeptActive", "on"}})
         Assert.Contains("$('#ctl00_ContentPlaceHolder1_AddDeptDiv').show();", edit)
         Assert.Matches("_txtDepartment"" type=""text""[^>]* value=""Stores""", edit)
         Assert.Matches("_chkDeptActive"" type=""checkbox"" />", edit)
