@@ -125,7 +125,7 @@ Partial Public Class CRM_CRMDepartments
         objDto.GR_CODE = hdnGrcodemode.Value
         objDto.GRC_ALIAS = txtAlias.Value
         objDto.GRC_DESC = txtDepartment.Value
-        objDto.GRD_DESCINFO = txtDeptDesc.Value
+        objDto.GRC_DESCINFO = txtDeptDesc.Value
         objDto.US_CODE = Session("UserCode")
         If chkDeptActive.Checked = True Then
             objDto.GRC_STATUS = "Y"

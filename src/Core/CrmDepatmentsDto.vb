@@ -3,7 +3,7 @@ Namespace Cylaza.Mediware.CAS.Core
         Public Property GR_CODE As Integer
         Public Property US_CODE As Integer
         Public Property GRC_DESC As String
-        Public Property GRD_DESCINFO As String
+        Public Property GRC_DESCINFO As String
         Public Property GRC_ALIAS As String
         Public Property GRC_STATUS As String
     End Class

@@ -44,7 +44,7 @@ Namespace Cylaza.Mediware.CAS.Domain
             cmd.Parameters.AddWithValue("GR_CODE", dto.GR_CODE)
             cmd.Parameters.AddWithValue("US_CODE", dto.US_CODE)
             cmd.Parameters.AddWithValue("GRC_DESC", If(CObj(dto.GRC_DESC), DBNull.Value))
-            cmd.Parameters.AddWithValue("GRC_DESCINFO", If(CObj(dto.GRD_DESCINFO), DBNull.Value))
+            cmd.Parameters.AddWithValue("GRC_DESCINFO", If(CObj(dto.GRC_DESCINFO), DBNull.Value))
             cmd.Parameters.AddWithValue("GRC_ALIAS", If(CObj(dto.GRC_ALIAS), DBNull.Value))
             cmd.Parameters.AddWithValue("GRC_STATUS", If(CObj(dto.GRC_STATUS), DBNull.Value))
             Return cmd
