@@ -141,10 +141,7 @@ Partial Public Class CRM_CRMDepartments
             End If
         End If
 
-        Dim UpsertDept As String = ""
-        UpsertDept = _departmentbll.SaveDepartments(objDto)
-
-        If UpsertDept Then
+        If _departmentbll.SaveDepartments(objDto) Then
             hdnGrcodemode.Value = 0
             txtAlias.Value = ""
             txtDepartment.Value = ""
